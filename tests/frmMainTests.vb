@@ -1,6 +1,6 @@
 Public Class frmMainTests
     Private ReadOnly AppPath As String = AppDomain.CurrentDomain.BaseDirectory
-    Private Questions As New List(Of String)
+    Private ReadOnly Questions As New List(Of String)
 
     ' Serves each file once on 127.0.0.1 and returns the URL the files stand under.
     Private Function Serve(ByVal files As Dictionary(Of String, String)) As String
@@ -57,7 +57,7 @@ Public Class frmMainTests
 
     <Fact>
     Public Sub CheckFindsTheSameVersionAndClosesWithoutAsking()
-        Dim url As String = Serve(New Dictionary(Of String, String) From {{"SharpCNC.Update", "1.5" & vbCrLf & "CNC3DCommander.exe"}})
+        Dim url As String = Serve(New Dictionary(Of String, String) From {{"SharpCNC.Update", "1.5"}})
         Dim wizard As frmMain = StartWizard(url, "1.5", "No")
         Assert.Empty(Questions)
         Assert.False(wizard.cmdCancel.Visible)

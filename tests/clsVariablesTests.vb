@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class clsVariablesTests
     Private ReadOnly StoreFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Variables.xml")
 
