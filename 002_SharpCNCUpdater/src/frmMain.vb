@@ -65,6 +65,7 @@ Public Class frmMain
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            lblResponse.Text = "Error Downloading Update" : tmrSplash.Enabled = True : Exit Sub
         End Try
         HTTP.DownloadURLitems.Clear()
         Dim sr As New StreamReader(AppPath & "SharpCNC.Update")
@@ -82,7 +83,7 @@ Public Class frmMain
             cmdCancel.Visible = False
         Else
             For i As Integer = 1 To temp.Count - 1
-                FileArray.Add(temp(i).ToString)
+                If temp(i) <> "" Then FileArray.Add(temp(i).ToString)
             Next
             tmrTimeout.Enabled = False
             Dim MB As MsgBoxResult = MsgBox("An Update is Available. Would you like to Update", vbQuestion + vbYesNo, "Update Available")
