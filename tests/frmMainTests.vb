@@ -84,7 +84,7 @@ Public Class frmMainTests
         Dim wizard As frmMain = StartWizard("http://127.0.0.1:" & FreePort() & "/", "1.0", "No")
         Assert.Empty(Questions)
         AssertClosing(wizard, "Error Downloading Update")
-        ' A URL that is none makes the download throw: the wizard shows why and closes, reading no list.
+        ' A malformed URL makes the download throw: the wizard shows why and closes without reading a list.
         File.Delete(AppPath & "SharpCNC.Update")
         wizard = StartWizard("updates/", "1.0", "OK")
         Assert.Single(Questions)
