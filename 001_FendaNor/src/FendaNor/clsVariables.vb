@@ -9,10 +9,7 @@ Public Class clsVariables
         ' file holding no table throws at Tables(0).
         ds.ReadXml(Path.GetDirectoryName(Application.ExecutablePath) & Global.Resources.ResourceAccess.outputpath)
 
-        Dim tmpDataTable As New DataTable
-        tmpDataTable = ds.Tables(0).Copy
-
-        Return tmpDataTable
+        Return ds.Tables(0).Copy
     End Function
 
     Public Sub SaveVariables(ByVal VariableList As DataTable)
@@ -41,7 +38,6 @@ Public Class clsVariables
                 dt.Rows.Add(Global.Resources.ResourceAccess.Variabletxt & n, Global.Resources.ResourceAccess.blankrecord)
             Next
 
-            Dim pk1 As DataColumn = dt.Columns(0)
             ' Column 0 is the key, so names must stay unique.
             dt.PrimaryKey = New DataColumn() {dt.Columns(0)}
 
