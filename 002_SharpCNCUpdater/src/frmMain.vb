@@ -83,7 +83,7 @@ Public Class frmMain
             cmdCancel.Visible = False
         Else
             For i As Integer = 1 To temp.Count - 1
-                If temp(i) <> "" Then FileArray.Add(temp(i).ToString)
+                If temp(i) <> "" Then FileArray.Add(temp(i))
             Next
             tmrTimeout.Enabled = False
             Dim MB As MsgBoxResult = MsgBox("An Update is Available. Would you like to Update", vbQuestion + vbYesNo, "Update Available")
