@@ -34,10 +34,10 @@ Public Class frmMain
         Read_SCValues()
     End Sub
 
-    Private Function _Running(ByVal Value As Object) As Boolean
+    Private Function _Running(ByVal ProcessName As String) As Boolean
         Dim bRunning As Boolean
         Dim procs As Process()
-        procs = Process.GetProcessesByName(Value)
+        procs = Process.GetProcessesByName(ProcessName)
         If procs.Count > 0 Then bRunning = True
         Return bRunning
     End Function
